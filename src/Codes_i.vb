@@ -214,9 +214,9 @@ Public Class Codes_i
 
         ' 検索ワード分割
         Dim wordArray() As String
-        ' Only the first character of vbCrLf (CR) acts as the separator, so every piece after the
-        ' first starts with LF, which the loop below removes.
-        wordArray = txtWords.Text.Split(vbCrLf)
+        ' Split at LF, so LF and CRLF text alike give one word per line. The CR that CRLF leaves at
+        ' the end of a piece is removed by the loop below.
+        wordArray = txtWords.Text.Split(vbLf)
         Dim i As Integer
         For i = 0 To wordArray.Length - 1
             wordArray(i) = wordArray(i).Replace(vbLf, "").Replace(vbCr, "")
@@ -278,9 +278,9 @@ Public Class Codes_i
 
         ' ファイル名だけ抽出
         Dim filename As String
-        ' Keeps the text after the last backslash. With no backslash, LastIndexOf gives -1 and the
+        ' Keeps the text after the last directory separator. With none, LastIndexOf gives -1 and the
         ' whole path is kept.
-        filename = Strings.Right(path, path.Length - path.LastIndexOf("\") - 1)
+        filename = Strings.Right(path, path.Length - path.LastIndexOf(System.IO.Path.DirectorySeparatorChar) - 1)
 
         ' ファイルの存在チェック
         If System.IO.File.Exists(path) = False Then
@@ -299,6 +299,8 @@ Public Class Codes_i
         fs.Close()
 
         Dim enc As System.Text.Encoding = GetCode(ar)
+        ' 判定できない場合はシステム既定のエンコードで読む
+        If enc Is Nothing Then enc = System.Text.Encoding.Default
 
         Dim srFile As New System.IO.StreamReader(path, enc)
         Dim i, rowCount As Integer
@@ -396,7 +398,7 @@ Public Class Codes_i
 
         Dim Strings As String = My.Settings.Files
         Dim wordArray() As String
-        ' Same CR-only split as the search words. The LF left at the front of each piece is
+        ' Split at CR, as the list is saved with CRLF. The LF left at the front of each piece is
         ' removed below, and the empty piece after the final CRLF is skipped.
         wordArray = Strings.Split(vbCrLf)
 
