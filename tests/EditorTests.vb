@@ -53,7 +53,7 @@ Public Class EditorTests
 
         ' Mono's grid fails on a header cell before it raises the event, so the handler is called.
         Settings().EditorPath = editor
-        Dim handler = f.GetType().GetMethod("dgvList_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim handler = f.GetType().GetMethod("dgvList_CellDoubleClick", Hidden)
         Assert.Empty(Messages(Sub() handler.Invoke(f, New Object() {f.dgvList, New DataGridViewCellEventArgs(0, -1)})))
         Assert.Empty(Started(editor, 1))
 

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class FileListTests
 
     ''' <summary>A folder tree whose filter matches are returned in the order the list shows them.</summary>
@@ -22,7 +20,7 @@ Public Class FileListTests
 
         WhileModal(Sub() f.cmdBaseFolderPath.PerformClick(),
                    Sub(fm)
-                       Dim owner = fm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fm)
+                       Dim owner = fm.GetType().GetField("owner", Hidden).GetValue(fm)
                        CType(owner, FolderBrowserDialog).SelectedPath = root
                        fm.DialogResult = DialogResult.OK
                    End Sub)

@@ -1,12 +1,10 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Drives the window as a user would: opens it as the start does, drops files on it, and closes
 ''' the modal dialogs and message boxes that it shows.
 ''' </summary>
 Module Ui
 
-    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Friend Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     Function Settings() As Global.Codes_i.My.MySettings
         Return Global.Codes_i.My.MySettings.Default
