@@ -17,8 +17,8 @@ Public Class ConfigTests
         Settings().FileNameFilter = "cs,vb"
         Settings().EditorPath = "/usr/bin/editor"
         Dim folder As String = NewFolder()
-        File.WriteAllText(System.IO.Path.Combine(folder, "a.vb"), "x")
-        File.WriteAllText(System.IO.Path.Combine(folder, "b.txt"), "x")
+        Write(folder, "a.vb", Encoding.ASCII, "x")
+        Dim matching As String = Write(folder, "b.txt", Encoding.ASCII, "x")
         Dim f = Open()
 
         Assert.Equal({"cs,vb", "/usr/bin/editor"}, Configure(f, Sub(dialog)
@@ -29,7 +29,7 @@ Public Class ConfigTests
         Assert.Equal("txt", Settings().FileNameFilter)
         Assert.Equal("/opt/editor", Settings().EditorPath)
         Drop(f, folder)
-        Assert.Equal({System.IO.Path.Combine(folder, "b.txt")}, Items(f.lbxFiles))
+        Assert.Equal({matching}, Items(f.lbxFiles))
 
         Assert.Equal({"txt", "/opt/editor"}, Configure(f, Sub(dialog)
                                                               dialog.txtFileNameFilter.Text = "vb"

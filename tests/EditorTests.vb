@@ -22,8 +22,7 @@ Public Class EditorTests
     Private Shared Function WindowWithAHit() As Global.Codes_i.Codes_i
         Dim folder As String = System.IO.Path.Combine(NewFolder(), "my sources")
         Directory.CreateDirectory(folder)
-        Dim source As String = System.IO.Path.Combine(folder, "a.vb")
-        File.WriteAllText(source, "x" & vbCrLf & "  hit here" & vbCrLf)
+        Dim source As String = Write(folder, "a.vb", Encoding.ASCII, "x", "  hit here")
         Dim f = Open()
         Drop(f, source)
         f.txtWords.Text = "hit"

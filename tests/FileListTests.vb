@@ -1,21 +1,24 @@
 Public Class FileListTests
 
-    ''' <summary>A folder tree whose filter matches are returned in the order the list shows them.</summary>
-    Private Shared Function SourceTree(ByRef rootFolder As String) As String()
+    ''' <summary>A folder tree of files that the filter "cs,vb" matches and files that it doesn't.</summary>
+    Private Shared Function SourceTree() As String
         Dim root As String = NewFolder()
-        rootFolder = root
         Directory.CreateDirectory(System.IO.Path.Combine(root, "sub", "deeper"))
         For Each name As String In {"b.vb", "A.CS", "d.txt", "e.vbx", "sub/c.Vb", "sub/deeper/f.cs", "sub/g.csv"}
-            File.WriteAllText(System.IO.Path.Combine(root, name), "x")
+            Write(root, name, Encoding.ASCII, "x")
         Next
+        Return root
+    End Function
+
+    ''' <summary>The matches in SourceTree, in the order the list shows them.</summary>
+    Private Shared Function Matches(ByVal root As String) As String()
         Return {"A.CS", "b.vb", "sub/c.Vb", "sub/deeper/f.cs"}.Select(Function(n) System.IO.Path.Combine(root, n)).ToArray()
     End Function
 
     <Fact>
     Public Sub FolderChosenInTheDialogListsTheFilesThatTheFilterMatchesSorted()
         Settings().FileNameFilter = "cs,vb"
-        Dim root As String = Nothing
-        Dim expected = SourceTree(root)
+        Dim root As String = SourceTree()
         Dim f = Open()
 
         WhileModal(Sub() f.cmdBaseFolderPath.PerformClick(),
@@ -25,7 +28,7 @@ Public Class FileListTests
                        fm.DialogResult = DialogResult.OK
                    End Sub)
 
-        Assert.Equal(expected, Items(f.lbxFiles))
+        Assert.Equal(Matches(root), Items(f.lbxFiles))
         Assert.Equal("4", f.lblTotalFileCount.Text)
         f.Close()
     End Sub
@@ -33,15 +36,13 @@ Public Class FileListTests
     <Fact>
     Public Sub DropOnTheWindowOrTheListReplacesTheListWithFoldersFilesAndNoMissingPaths()
         Settings().FileNameFilter = "cs,vb"
-        Dim root As String = Nothing
-        Dim expected = SourceTree(root)
-        Dim notes As String = System.IO.Path.Combine(NewFolder(), "notes.txt")
-        File.WriteAllText(notes, "x")
+        Dim root As String = SourceTree()
+        Dim notes As String = Write(NewFolder(), "notes.txt", Encoding.ASCII, "x")
         Dim f = Open()
         f.lbxFiles.Items.Add("/old/entry.vb")
 
         Drop(f, root, notes, "/no/such/path.vb")
-        Assert.Equal(expected.Concat({notes}), Items(f.lbxFiles))
+        Assert.Equal(Matches(root).Concat({notes}), Items(f.lbxFiles))
         Assert.Equal("5", f.lblTotalFileCount.Text)
 
         Drop(f.lbxFiles, notes)

@@ -2,12 +2,6 @@ Public Class SearchTests
 
     Private Const Done As String = "ワード検索を終了しました。"
 
-    Private Shared Function Write(ByVal folder As String, ByVal name As String, ByVal enc As Encoding, ByVal ParamArray lines() As String) As String
-        Dim path As String = System.IO.Path.Combine(folder, name)
-        File.WriteAllBytes(path, enc.GetBytes(String.Join(vbCrLf, lines) & vbCrLf))
-        Return path
-    End Function
-
     Private Shared Function Rows(ByVal grid As DataGridView) As String()()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) {"clmPath", "clmFileName", "clmLineNo", "clmWord", "clmLineText"}.Select(Function(c) CStr(r.Cells(c).Value)).ToArray()).ToArray()

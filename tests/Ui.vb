@@ -71,6 +71,13 @@ Module Ui
         Return folder
     End Function
 
+    ''' <summary>Writes the lines, each ended by CRLF, to folder/name in enc; returns the path.</summary>
+    Function Write(ByVal folder As String, ByVal name As String, ByVal enc As Encoding, ByVal ParamArray lines() As String) As String
+        Dim path As String = System.IO.Path.Combine(folder, name)
+        File.WriteAllBytes(path, enc.GetBytes(String.Join(vbCrLf, lines) & vbCrLf))
+        Return path
+    End Function
+
     Function Items(ByVal list As ListBox) As String()
         Return list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
     End Function
