@@ -96,7 +96,11 @@ Public Class Codes_i
             If System.IO.Directory.Exists(sFileNames(i)) Then
 
                 ' 最も深い階層のファイル名を取得する
-                aryFileName = GetFilesMostDeep(sFileNames(i))
+                ' A folder that can't be read keeps the one empty name, so nothing is added for it.
+                Try
+                    aryFileName = GetFilesMostDeep(sFileNames(i))
+                Catch ex As UnauthorizedAccessException
+                End Try
 
             Else
                 'ファイルの場合はそれをそのまま採用する
@@ -184,7 +188,12 @@ Public Class Codes_i
 
         '再帰処理で更にサブディレクトリへ移行している
         For Each stDir As String In System.IO.Directory.GetDirectories(stRootPath)
-            aryFiles = GetFilesMostDeep(stDir, stPattern)
+            ' 読めないサブディレクトリは飛ばす
+            Try
+                aryFiles = GetFilesMostDeep(stDir, stPattern)
+            Catch ex As UnauthorizedAccessException
+                Continue For
+            End Try
 
             If Not aryFiles Is Nothing Then
                 ary.AddRange(aryFiles)
@@ -467,10 +476,12 @@ Public Class Codes_i
             If b1 <= &H6 OrElse b1 = &H7F OrElse b1 = &HFF Then
                 '0x00-0x06, 0x7F, 0xFFを調べる
                 except00 = True
-                ' The first 0x00 followed by a byte below 0x80 returns Encoding.Unicode at once. i
-                ' < len - 1 keeps bytes(i + 1) in range.
+                ' The first 0x00 followed by a byte below 0x80 returns UTF-16 at once: big-endian
+                ' when the 0x00 is at an even offset (00 41), else little-endian (41 00 42). i <
+                ' len - 1 keeps bytes(i + 1) in range.
                 If b1 = &H0 AndAlso i < len - 1 AndAlso bytes(i + 1) <= &H7F Then
                     'UnicodeBEかもしれない
+                    If i Mod 2 = 0 Then Return Encoding.BigEndianUnicode
                     Return Encoding.Unicode
                 End If
             End If

@@ -1,5 +1,8 @@
 Public Class FileListTests
 
+    Private Declare Function chmod Lib "libc" (ByVal path As String, ByVal mode As Integer) As Integer
+    Private Declare Function seteuid Lib "libc" (ByVal uid As Integer) As Integer
+
     ''' <summary>A folder tree of files that the filter "cs,vb" matches and files that it doesn't.</summary>
     Private Shared Function SourceTree() As String
         Dim root As String = NewFolder()
@@ -58,6 +61,26 @@ Public Class FileListTests
             Raise(target, "OnDragEnter", text)
             Assert.Equal(DragDropEffects.None, text.Effect)
         Next
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AFolderThatCannotBeReadIsLeftOutAndTheRestIsListed()
+        Settings().FileNameFilter = "cs,vb"
+        Dim root As String = SourceTree()
+        Dim locked As String = System.IO.Path.Combine(root, "sub", "deeper")
+        Assert.Equal(0, chmod(locked, 0))
+        Dim f = Open()
+
+        ' As root, the folder can be read only by another user, so the drop is made as nobody.
+        Dim asRoot As Boolean = seteuid(65534) = 0
+        Try
+            Drop(f, root, locked)
+        Finally
+            If asRoot Then seteuid(0)
+        End Try
+
+        Assert.Equal(Matches(root).Take(3), Items(f.lbxFiles))
         f.Close()
     End Sub
 
