@@ -5,8 +5,6 @@ Imports System.Text.RegularExpressions
 Public Class Codes_i
 
     Private Sub cmdBaseFolderPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBaseFolderPath.Click
-        ' 結果を格納する変数
-        Dim crtFilePath As String
         ' A one-element array lets the chosen folder go through the same getFileNames path as
         ' dropped items.
         Dim aryTmp(0) As String
@@ -20,8 +18,7 @@ Public Class Codes_i
         If dialog.ShowDialog() = DialogResult.OK Then
 
             ' [OK]を押したら処理を継続する。
-            crtFilePath = dialog.SelectedPath
-            aryTmp(0) = crtFilePath
+            aryTmp(0) = dialog.SelectedPath
 
             ' ファイル一覧取得
             getFileNames(aryTmp)
@@ -104,8 +101,7 @@ Public Class Codes_i
 
             Else
                 'ファイルの場合はそれをそのまま採用する
-                Dim strTmp As String = sFileNames(i)
-                aryFileName(0) = strTmp
+                aryFileName(0) = sFileNames(i)
 
             End If
 
