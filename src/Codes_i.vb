@@ -401,17 +401,17 @@ Public Class Codes_i
         ' 前回終了時の状態を復旧
         txtWords.Text = My.Settings.SearchStrings
 
-        Dim Strings As String = My.Settings.Files
-        Dim wordArray() As String
+        Dim filesList As String = My.Settings.Files
+        Dim fileArray() As String
         ' Split at CR, as the list is saved with CRLF. The LF left at the front of each piece is
         ' removed below, and the empty piece after the final CRLF is skipped.
-        wordArray = Strings.Split(vbCrLf)
+        fileArray = filesList.Split(vbCrLf)
 
         Dim i As Integer
-        For i = 0 To wordArray.Length - 1
-            If wordArray(i).Trim().Length = 0 Then Continue For
+        For i = 0 To fileArray.Length - 1
+            If fileArray(i).Trim().Length = 0 Then Continue For
             ' リストに追加
-            Me.lbxFiles.Items.Add(wordArray(i).Replace(vbLf, "").Replace(vbCr, ""))
+            Me.lbxFiles.Items.Add(fileArray(i).Replace(vbLf, "").Replace(vbCr, ""))
         Next
 
     End Sub
